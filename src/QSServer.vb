@@ -201,7 +201,7 @@ Public Class QSServer : Inherits QSCore
         Return rule
     End Function
 
-    Public Function AddRuleParameter(rule As QSListSet.RuleRow, nameType As Name_Type, beforeParam As QSListSet.ParameterRow) As QSListSet.ParameterRow
+    Public Overloads Function AddRuleParameter(rule As QSListSet.RuleRow, nameType As Name_Type, beforeParam As QSListSet.ParameterRow) As QSListSet.ParameterRow
         ' A rule counts as used once any OutCharElement references it. Its parameter list is
         ' then frozen, since mappings bind one in-characteristic per parameter.
         If IsRuleUsed(rule) Then
