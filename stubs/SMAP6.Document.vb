@@ -148,7 +148,8 @@ Namespace SMAP6.Document
             End Set
         End Property
 
-        ''' <summary>Writes the variant's part file from its category's master file.</summary>
+        ''' <summary>Writes the variant's part file from its category's master file; on the managed platforms a
+        ''' failed write is a failed upload, which aborts.</summary>
         Public Sub Generate(ByVal lm As LogMan, ByVal bShow As Boolean, ByVal cad As Cad.CADClient)
             If cad Is Nothing Then cad = Base.Cad.CadServer.CADMan
             If Not cad.Running Then Throw New InvalidOperationException("The CAD session is not running.")
@@ -158,7 +159,12 @@ Namespace SMAP6.Document
             Dim lines As New List(Of String) From {"SMAP " & info.Specification}
             If info.ss.SD.guidPart <> "" Then lines.Add("GUID " & info.ss.SD.guidPart & " " & info.ss.SH.PartVersion)
             lines.Add(PartName)
-            File.WriteAllLines(FilePath, lines)
+            Try
+                File.WriteAllLines(FilePath, lines)
+            Catch ex As Exception When FileServer.mfm IsNot Nothing AndAlso (TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException)
+                ' On the managed platforms writing the file is its upload to the vault.
+                Throw New WebUploadException(ex.Message, True)
+            End Try
         End Sub
     End Class
 
