@@ -271,21 +271,23 @@ Public Class QSServer : Inherits QSCore
         End If
 
         Dim rule As QSListSet.RuleRow = parameter.RuleRow
+        Dim name As String = parameter.Name, prevName As String = parameter.PrevName
+        ' The row goes first, so the successor can take its PrevName without breaking the
+        ' unique (IDRule, PrevName) key.
+        QSList.Parameter.RemoveParameterRow(parameter)
         ' Unlinking keeps the chain whole: a removed tail hands LastParamName to its
         ' predecessor, and otherwise the one successor pointing at it is rewired to its
         ' predecessor.
-        If rule.LastParamName = parameter.Name Then
-            rule.LastParamName = parameter.PrevName
+        If rule.LastParamName = name Then
+            rule.LastParamName = prevName
         Else
             For Each p As QSListSet.ParameterRow In rule.GetParameterRows()
-                If p.PrevName = parameter.Name Then
-                    p.PrevName = parameter.PrevName
+                If p.PrevName = name Then
+                    p.PrevName = prevName
                     Exit For
                 End If
             Next
         End If
-
-        QSList.Parameter.RemoveParameterRow(parameter)
     End Sub
 
     ''' <summary>
@@ -309,6 +311,7 @@ Public Class QSServer : Inherits QSCore
         For Each prow In rule.GetParameterRows
             QSList.Parameter.RemoveParameterRow(prow)
         Next
+        rule.LastParamName = ""
 
         Return AddRuleParamUnsafe(rule, parameters)
     End Function
