@@ -23,12 +23,10 @@ Namespace SMAP6.Controls
 
         Public Enum CounterColors
             Black
-            White
         End Enum
 
         Public Enum ProgressColors
             Cyan
-            Blue
         End Enum
 
         Public Property CounterColor As CounterColors

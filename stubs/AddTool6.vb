@@ -1,6 +1,5 @@
-' Stand-ins for the add-in tools' COM classes AddTool6.Tool and LPAddTool6.AddTool (late bound through
-' CreateObject by their ProgIds): each registers or unregisters its add-in as a value under the
-' machine key HKLM\SOFTWARE\RenvoLia.NET\SMAP.
+' Stand-in for the add-in tool's COM class AddTool6.Tool (late bound through CreateObject by its
+' ProgId): registers its add-in as a value under HKLM\SOFTWARE\RenvoLia.NET\SMAP.
 Imports System.Runtime.InteropServices
 
 Namespace AddTool6
@@ -21,21 +20,6 @@ Namespace AddTool6
                     key.DeleteValue(progId, False)
                 End If
             End Using
-        End Sub
-    End Class
-
-End Namespace
-
-Namespace LPAddTool6
-
-    <ProgId("LPAddTool6.AddTool")>
-    Public Class AddTool
-        Public Sub IniReg()
-            AddTool6.AddInRegistry.Register("LPAddTool6.AddTool", True)
-        End Sub
-
-        Public Sub DeleteReg()
-            AddTool6.AddInRegistry.Register("LPAddTool6.AddTool", False)
         End Sub
     End Class
 
