@@ -314,7 +314,7 @@ Public Class frmProgress
 
     End Function
     Public Function Register_STD(ByVal regOpts As RegisterStandardOptions) As DialogResult
-        m_Importer = New Import(IIf(bLog And regOpts.Log, sLogPath, ""), False)
+        If m_Importer Is Nothing Then m_Importer = New Import(IIf(bLog And regOpts.Log, sLogPath, ""), False)
 
         Return Register_STD(New CountableWrapStringDict(regOpts.Files), regOpts.CheckVer, regOpts.Scanlinks, regOpts.Log, regOpts.Update, regOpts.MultiPart, regOpts.FileStart)
 

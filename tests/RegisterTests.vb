@@ -72,6 +72,19 @@ Public Class RegisterTests
         Assert.Contains(env.Table("Paths").Rows.Cast(Of DataRow), Function(r) CStr(r("Path")) = folder)
     End Sub
 
+    <Fact>
+    Public Sub AFolderOutsideTheStandardFolderIsRefusedInTheLog()
+        Dim env As New SmapEnv
+        SmapEnv.Part(env.UserFolder, "user.par", "User", {"U1"})
+        Dim log As String = Path.Combine(env.Root, "log.txt")
+        Using ans As New DialogAnswerer
+            Assert.Equal(DialogResult.OK, Run(Function(frm) frm.Register_STD(Files(env.UserFolder), True, True, False, "*", True, False), logPath:=log))
+            Assert.Empty(ans.Texts)
+        End Using
+        Assert.Contains("! " & env.UserFolder & vbTab & "#<strChooseSTD>", File.ReadAllText(log))
+        Assert.Null(env.Doc(Path.Combine(env.UserFolder, "user.par")))
+    End Sub
+
     <Theory>
     <InlineData(ImportMode.STD, "user", "#<strChooseSTD>")>
     <InlineData(ImportMode.USER, "std", "#<dbaAddUCannotAddfolder>")>
