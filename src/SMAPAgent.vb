@@ -261,7 +261,7 @@ Public Class SMAPAgent
             ' Entries are added in split order, so names and values alternate as WriteAddtool
             ' expects.
             s = Split(Settings.AddToolString, "#T#")
-            If s.Length > 0 Then
+            If Settings.AddToolString <> "" Then
                 _AddToolSettings = New Collection()
                 For i = 0 To s.Length - 1
                     _AddToolSettings.Add(s(i))

@@ -4,7 +4,7 @@ Public Class AgentTests
     End Function
 
     <Fact>
-    Public Sub SilentRunWritesTheAddToolsOfTheSettingsAndRegistersTheAddIns()
+    Public Sub SilentRunWritesTheAddToolsOfTheSettingsAndRegistersTheAddInsOrNothingWithoutThem()
         Dim env As New SmapEnv(extraIni:="AddTool=Router#T#3;9#T#Viewer#T#1" & vbLf & "UseSMAP6InSE=True")
         Dim agent As New SMAPAgent
         agent.RunSMAPAgent(True)
@@ -21,6 +21,10 @@ Public Class AgentTests
         Assert.NotEqual(refresh, AddTool("refresh"))
         Assert.Null(SmapEnv.MachineValue("LPAddTool6.AddTool"))
         Assert.Null(SmapEnv.MachineValue("UseSMAP6"))
+
+        env = New SmapEnv()
+        Call New SMAPAgent().RunSMAPAgent(True)
+        Assert.Null(Microsoft.Win32.Registry.LocalMachine.OpenSubKey(SMAP6.Base.RegServer.MachineKey & "\AddTool"))
     End Sub
 
     <Theory>
