@@ -52,7 +52,7 @@ Namespace SMAP6.Document
             GUID = CStr(r("GUID"))
         End Sub
 
-        ''' <summary>Writes the record of this document's path, adding it when there is none.</summary>
+        ''' <summary>Writes the record of this document's path, adding it when there is none; the caller saves.</summary>
         Friend Sub WriteRecord()
             Dim t As DataTable = DBStore.Table("Documents")
             Dim r As DataRow = DBStore.FindByPath(t, FilePath)
@@ -68,7 +68,6 @@ Namespace SMAP6.Document
             r("PartName") = Part
             r("GUID") = GUID
             ID = CInt(r("ID"))
-            DBStore.Save()
         End Sub
 
         ''' <summary>Writes the record: SYNCHRONIZED when the file exists; a registered document whose file
@@ -82,11 +81,13 @@ Namespace SMAP6.Document
             End If
             If FileServer.FileExists(FilePath) Then
                 StatusID = STATUS.SYNCHRONIZED
-                WriteRecord()
             ElseIf r IsNot Nothing Then
                 StatusID = STATUS.REPLACE_DOC
-                WriteRecord()
+            Else
+                Exit Sub
             End If
+            WriteRecord()
+            DBStore.Save()
         End Sub
 
         ''' <summary>Every file linked from this one, followed through the linked files: existing ones go into
