@@ -186,16 +186,14 @@ Public Class RegisterTests
         Dim folder As String = env.Folder(Path.Combine("std", "bpa"))
         Dim part As String = SmapEnv.Part(folder, "rails.par", "Rails", {"R1"})
         Dim kept As String = SmapEnv.Part(folder, "rods.par", "Rods", {"R2"})
-        Run(Function(frm)
-                frm.Register_BPA(Files(part, kept), False, False, False, True, multiPart)
-                Return frm.DialogResult
-            End Function)
+        Dim register = Function(frm As frmProgress)
+                           frm.Register_BPA(Files(part, kept), False, False, False, True, multiPart)
+                           Return frm.DialogResult
+                       End Function
+        Run(register)
         Assert.Contains(env.Table("Paths").Rows.Cast(Of DataRow), Function(r) CStr(r("Path")) = folder)
         File.Delete(part)
-        Run(Function(frm)
-                frm.Register_BPA(Files(part, kept), False, False, False, True, multiPart)
-                Return frm.DialogResult
-            End Function)
+        Run(register)
         Assert.Equal(expected, env.Status(part))
         Assert.Equal(STATUS.SYNCHRONIZED, env.Status(kept))
     End Sub
@@ -233,7 +231,8 @@ Public Class RegisterTests
         opts.Write(xml)
         Dim read As RegisterStandardOptions = RegisterStandardOptions.Read(xml)
         Assert.Equal(opts.Files, read.Files)
-        Assert.Equal({2, 0, 1, 0, 0, 1}, {read.FileStart, CInt(read.CheckVer), -CInt(read.Scanlinks), CInt(read.Log), CInt(read.Update), -CInt(read.MultiPart)})
+        Assert.Equal(2, read.FileStart)
+        Assert.Equal({False, True, False, False, True}, {read.CheckVer, read.Scanlinks, read.Log, read.Update, read.MultiPart})
         Assert.Null(RegisterStandardOptions.Read(Path.Combine(env.Root, "none.xml")).Files)
         Assert.Equal("RegisterStandardOptions_" & env.DbFolder.Replace("/", "_") & "_smapdb", RegisterStandardOptions.DefaultFilename)
     End Sub
