@@ -62,7 +62,7 @@ Public Class QSServer : Inherits QSCore
             Next
 
         Catch ex As Exception
-
+            Throw
         Finally
             sqlCon.Close()
         End Try
@@ -111,7 +111,7 @@ Public Class QSServer : Inherits QSCore
             Next
 
         Catch ex As Exception
-
+            Throw
         Finally
             sqlCon.Close()
             sqlCon.Dispose()
@@ -358,6 +358,7 @@ Public Class QSServer : Inherits QSCore
                 QSList.InCharOrder.AddInCharOrderRow(outChar, pic.inCharGUID, pic.param)
             Catch ex As Exception
                 RemoveQSElement(outChar)
+                Throw
             End Try
         Next
 

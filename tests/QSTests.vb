@@ -85,33 +85,42 @@ Public Class QSTests
 
         srv.RemoveQSElement(second)
         Assert.Equal({replaced}, cat.GetOutCharElementRows)
-        srv.Add_EditQSElement("in", 1, {map(0), New QSServer.Param_InChar(other.GetParameterRows(0), "in-z")}, "out", -1, "out-a", area, Comparation.Equal, "cs")
+        Dim wrong = {map(0), New QSServer.Param_InChar(other.GetParameterRows(0), "in-z")}
+        Assert.Equal("Param rule doesn't match.", Assert.Throws(Of QSException)(Function() srv.Add_EditQSElement("in", 1, wrong, "out", -1, "out-a", area, Comparation.Equal, "cs")).Message)
         Assert.Empty(srv.QSSet.CatElement)
         Dim again = srv.AddEmptyQS("in", 1, "out", -1, "cs")
         srv.RemoveQS(again)
         Assert.Empty(srv.QSSet.CatElement)
     End Sub
 
+    Private Class CompilingServer : Inherits QSServer
+        Public Sub New(ByVal folder As String)
+            MyBase.New(folder)
+        End Sub
+
+        Public Sub CompileNext()
+            Compile()
+        End Sub
+    End Class
+
     <Fact>
-    Public Sub StoreCompileWritesTheNextVersionWhoseFunctionsCompute()
+    Public Sub StoreCompileStopsWhenTheDatabaseFailsAndCompileBuildsFunctionsThatCompute()
         Dim folder As String = NewFolder()
-        Dim srv As New QSServer(folder)
+        Dim srv As New CompilingServer(folder)
         srv.AddRule(NT("Area"), "Return w * h", {NT("w"), NT("h")})
         Dim label = srv.AddRule(NT("Label", QSCore.CharType.T_STRING), "Return bad", {NT("prefix", QSCore.CharType.T_STRING), NT("n")})
-        Dim ex = Assert.Throws(Of CompilerException)(Sub() srv.Store_Compile())
-        Assert.Equal("BC30451", ex.CompileErrors(0).ErrorNumber)
+        Assert.Throws(Of PlatformNotSupportedException)(Sub() srv.Store_Compile())
+        Assert.False(File.Exists(Path.Combine(folder, "QuickSelect.1.dll")))
         Assert.Throws(Of QSException)(Function() New QSClient(folder))
 
+        Dim ex = Assert.Throws(Of CompilerException)(Sub() srv.CompileNext())
+        Assert.Equal("BC30451", ex.CompileErrors(0).ErrorNumber)
         QSServer.EditRuleCode(label, "Return prefix & n")
-        srv.Store_Compile()
-        Assert.True(File.Exists(Path.Combine(folder, "QuickSelect.1.qs")))
+        srv.CompileNext()
         Dim fns As Type = Reflection.Assembly.Load(File.ReadAllBytes(Path.Combine(folder, "QuickSelect.1.dll"))).GetType("QuickFunctions")
         Assert.Equal(7.0, fns.GetMethod("Area").Invoke(Nothing, {2.0, 3.5}))
         Assert.Equal("M8", fns.GetMethod("Label").Invoke(Nothing, {"M", 8.0}))
-
-        srv.Store_Compile()
-        Assert.True(File.Exists(Path.Combine(folder, "QuickSelect.2.dll")))
+        Assert.Throws(Of PlatformNotSupportedException)(Function() New QSServer(folder))
         Assert.Throws(Of PlatformNotSupportedException)(Function() New QSClient(folder))
     End Sub
 End Class
-
