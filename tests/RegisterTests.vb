@@ -60,6 +60,11 @@ Public Class RegisterTests
         Assert.Equal(STATUS.SYNCHRONIZED, env.Status(opts.Files(1)))
         Assert.Null(env.Doc(Path.Combine(env.StdFolder, "sub", "c.par")))
         Assert.False(File.Exists(RegisterStandardOptions.DefaultXmlPath))
+
+        File.Delete(opts.Files(1))
+        Call New RegisterStandardOptions With {.Files = {opts.Files(1)}, .Update = True, .MultiPart = True}.Write()
+        Assert.Equal(DialogResult.OK, Run(Function(frm) frm.Register_STD(RegisterStandardOptions.DefaultXmlPath)))
+        Assert.Equal(STATUS.SYNCHRONIZED, env.Status(opts.Files(1)))
     End Sub
 
     <Fact>
@@ -103,6 +108,7 @@ Public Class RegisterTests
         If message = "" Then
             Assert.Equal({IO.Path.Combine(path, "user.par")}, found.Keys.ToArray)
             Assert.Empty(errors)
+            Assert.False(CBool(env.Table("Paths").Rows.Cast(Of DataRow).Single()("IsStd")))
         Else
             Assert.Empty(found)
             Assert.Equal({path & vbTab & message}, errors.ToArray)
@@ -165,6 +171,18 @@ Public Class RegisterTests
             Assert.Contains(v2 & vbTab & " [2] #<strOK>", text)
             Assert.Contains("! " & v1 & vbTab & "'" & v1 & "' has version 1, older than the registered version 2.", text)
         End If
+    End Sub
+
+    <Fact>
+    Public Sub ADatabaseThatCannotBeWrittenIsLoggedAsAnError()
+        Dim env As New SmapEnv
+        Dim part As String = SmapEnv.Part(env.StdFolder, "cams.par", "Cams", {"C1"})
+        Directory.Delete(env.DbFolder)
+        Dim log As String = Path.Combine(env.Root, "log.txt")
+        Assert.Equal(DialogResult.OK, Run(Function(frm) frm.Register_STD(Files(part), True, False, True, False, False), logPath:=log))
+        Dim text As String = File.ReadAllText(log)
+        Assert.Contains("! " & part & vbTab, text)
+        Assert.DoesNotContain("#<strOK>", text)
     End Sub
 
     <Fact>

@@ -29,6 +29,12 @@ Public Class SmartExistTests
             Assert.Equal("Smart", frm.Text)
             Assert.True(frm.SmartInstallerResultOK)
         End Using
+
+        Directory.Delete(env.DbFolder, True)
+        Dim imp As New Import(log, False)
+        Assert.ThrowsAny(Of IOException)(Function() imp.Import_Smart(New Collection From {inside}, True, "Smart"))
+        Assert.Contains("! " & inside.Name & vbTab, File.ReadAllText(log))
+        Assert.DoesNotContain("#<strOK>", File.ReadAllText(log))
     End Sub
 
     <Fact>

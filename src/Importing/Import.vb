@@ -214,7 +214,7 @@ Namespace Importing
                                     If Core.IsStdFolder(part.FilePath) Then
                                         linkCat = RegisterCat(part.FilePath, bCheckVersion, False, False)
                                         part.ID = cref.ID
-                                        _Logger.Log(String.Format(lng_impLinkAdded, part.FilePath))
+                                        If Not linkCat Is Nothing Then _Logger.Log(String.Format(lng_impLinkAdded, part.FilePath))
                                     Else
                                         Dim text As String
                                         text = String.Format(lng_impLinkNotinSTDfolder, part.FilePath)
@@ -350,7 +350,7 @@ Namespace Importing
         End Sub
         ''' <summary>
         ''' Reads a file into a new category and synchronizes it into the database. Returns Nothing
-        ''' when the file or its data file is missing, on read errors and on abort.
+        ''' when the file or its data file is missing, on read and database errors and on abort.
         ''' </summary>
         Private Function RegisterCat(ByVal sPAth As String, checkVer As Boolean, log As Boolean, MULTIpart As Boolean) As Category
             ' And evaluates both checks. In update mode, a missing multipart file is left
@@ -467,8 +467,11 @@ Namespace Importing
                     Try
                         RegisterCat.Synchronize(_AbortReg)
                     Catch ex As Exception
+                        _Logger.Log(sPAth, ex.Message, True)
+                        RegisterCat = Nothing
+                        catOK = False
                     End Try
-                    If log Then
+                    If log And catOK Then
                         If _AbortReg Then
                             _Logger.Log(sPAth, Singleton(Of LRS).Instance("lp.qpm.Aborted", "#<lp.qpm.Aborted>"), False)
                         Else
@@ -556,8 +559,11 @@ Namespace Importing
                     Try
                         RegisterCatSmart.Synchronize(_AbortReg, Guids)
                     Catch ex As Exception
+                        _Logger.Log(sPAth, ex.Message, True)
+                        RegisterCatSmart = Nothing
+                        catOK = False
                     End Try
-                    If log Then
+                    If log And catOK Then
                         If _AbortReg Then
                             _Logger.Log(sPAth, Singleton(Of LRS).Instance("lp.qpm.Aborted", "#<lp.qpm.Aborted>"), False)
                         Else
@@ -704,7 +710,7 @@ Namespace Importing
                             i += 1
                             e_RegFileLink(d.ID, ld, i, LinkType.mainlink)
                             OnAbortEnable()
-                            If _AbortReg Then Exit For
+                            If _AbortReg Then Exit Sub
                         Next
                         For Each ld As DBDocument In d.InterPLinks
                             i += 1
@@ -895,7 +901,7 @@ Namespace Importing
                     OnErrorOccurred(path, Sret)
                     _Logger.Log(path, Sret, True)
                 Else
-                    DB.Administrative.Add_Path(UNCPath, True)
+                    DB.Administrative.Add_Path(UNCPath, mode = ImportMode.STD)
                 End If
             Else
                 OnErrorOccurred(path, Scheck)
