@@ -29,10 +29,12 @@ Public Class SMAPAgent
                 Exit Sub
             End Try
         End If
-        ChangeLNK()
+        If Not reg Is Nothing Then reg.Close()
         ' Settings are loaded only when the caller supplied none or an empty collection. A filled
         ' collection set from outside is used as it is.
         If AddToolSettings Is Nothing Then ReadAddtoolSets() Else If AddToolSettings.Count = 0 Then ReadAddtoolSets()
+        ' After the settings, so that HideAdminToolsInSTART has been read.
+        ChangeLNK()
         ' Nothing is written when loading failed or gave no entries.
         If AddToolSettings Is Nothing Then Exit Sub
         If AddToolSettings.Count = 0 Then Exit Sub
@@ -178,8 +180,9 @@ Public Class SMAPAgent
         Dim i As Integer
         Dim bSmartWork As Boolean
         ' The collection is 1-based and holds name/value pairs: odd index is the name, the next
-        ' index is the value. For example ("ToolA", "3;9") writes ToolA=3;9.
-        For i = 1 To AddToolSettings.Count Step 2
+        ' index is the value. For example ("ToolA", "3;9") writes ToolA=3;9. A last name without a
+        ' value is skipped.
+        For i = 1 To AddToolSettings.Count - 1 Step 2
             RegServer.SaveMachineSetting("AddTool", AddToolSettings(i), AddToolSettings(i + 1))
             ' This is a substring test. "3;9" matches, but so do "18" and "100".
             If (InStr(AddToolSettings(i + 1), "8") > 0) Or (InStr(AddToolSettings(i + 1), "9") > 0) Or (InStr(AddToolSettings(i + 1), "10") > 0) Then
@@ -219,11 +222,12 @@ Public Class SMAPAgent
             ' The key is created when missing, so SetValue always has a writable key.
             keyRoot = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\RenvoLia.NET\SMAP", True)
             If keyRoot Is Nothing Then
-                Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\RenvoLia.NET\SMAP")
+                Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\RenvoLia.NET\SMAP").Close()
                 keyRoot = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\RenvoLia.NET\SMAP", True)
             End If
             ' A Boolean passed to SetValue is stored as the string "True".
             keyRoot.SetValue("UseSMAP6", True)
+            keyRoot.Close()
         Else
             keyRoot = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\RenvoLia.NET\SMAP", True)
             If Not keyRoot Is Nothing Then
@@ -233,7 +237,7 @@ Public Class SMAPAgent
                 Catch ex As Exception
 
                 End Try
-
+                keyRoot.Close()
             End If
         End If
     End Sub

@@ -25,6 +25,11 @@ Public Class AgentTests
         env = New SmapEnv()
         Call New SMAPAgent().RunSMAPAgent(True)
         Assert.Null(Microsoft.Win32.Registry.LocalMachine.OpenSubKey(SMAP6.Base.RegServer.MachineKey & "\AddTool"))
+
+        env = New SmapEnv(extraIni:="AddTool=Router#T#3;9#T#")
+        Call New SMAPAgent().RunSMAPAgent(True)
+        Assert.Equal("3;9", AddTool("Router"))
+        Assert.NotNull(AddTool("refresh"))
     End Sub
 
     <Theory>
