@@ -150,6 +150,7 @@ Public Class frmProgress
             ' Height only changes when the value actually changes, so setting the same value twice
             ' does not shrink or grow the form twice.
             If Value <> m_subVis Then
+                m_subVis = Value
                 ProgressCTR1.lblSub.Visible = Value
                 ProgressCTR1.prgSub.Visible = Value
                 If Value Then
@@ -196,15 +197,18 @@ Public Class frmProgress
                 Case PrgState.GENER
                     If Not FileServer.mfm Is Nothing Then FileServer.mfm.Init()
                     ' A separate CAD client is created for each run and quit when generation
-                    ' returns.
+                    ' returns or fails.
                     Dim ccc As New Cad.CADClient
                     ccc.CAD_Create_Object(False)
-                    If _Cats Is Nothing Then
-                        m_gener.Generate(_Docs, ccc)
-                    Else
-                        m_gener.GenerateCats(_Cats, ccc)
-                    End If
-                    ccc.Quit()
+                    Try
+                        If _Cats Is Nothing Then
+                            m_gener.Generate(_Docs, ccc)
+                        Else
+                            m_gener.GenerateCats(_Cats, ccc)
+                        End If
+                    Finally
+                        ccc.Quit()
+                    End Try
 
                 Case PrgState.SMART
                     SmartInstallerResultOK = m_Importer.Import_Smart(_objs, True, "SmartInstaller")
@@ -314,7 +318,7 @@ Public Class frmProgress
 
     End Function
     Public Function Register_STD(ByVal regOpts As RegisterStandardOptions) As DialogResult
-        If m_Importer Is Nothing Then m_Importer = New Import(IIf(bLog And regOpts.Log, sLogPath, ""), False)
+        If m_Importer Is Nothing Then m_Importer = New Import(IIf(bLog And regOpts.Log, sLogPath, ""), regOpts.Update)
 
         Return Register_STD(New CountableWrapStringDict(regOpts.Files), regOpts.CheckVer, regOpts.Scanlinks, regOpts.Log, regOpts.Update, regOpts.MultiPart, regOpts.FileStart)
 
