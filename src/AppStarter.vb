@@ -63,6 +63,7 @@ Public MustInherit Class AppStarter : Inherits SMAP6.Base.LogBase
 
             app.Init()
             app.Run()
+            Return True
         Catch ex As AlleVia.Common.MultiLangException
             Log(ex)
         Catch ex As Exception
@@ -152,11 +153,9 @@ Public MustInherit Class AppStarter : Inherits SMAP6.Base.LogBase
                 End If
 
                 Try
-                    ' A platform failure returns False with no message and without releasing the
-                    ' licence.
                     FileServer.InitPlatform(Settings.TargetPlatform)
                 Catch ex As Exception
-                    Return False
+                    strErrMess &= ex.Message & vbCrLf
                 End Try
 
             ElseIf lic.Status = LicenseClient.LIC_CLIENT_STATUS.ErrorNoServerSelected Then

@@ -18,6 +18,7 @@ Public Class BugLogMan
             ' the base message log with the full exception text.
             Dim _frmBugMan As New Controls.frmBugMan(ex, Application.ProductName, Application.ProductVersion)
             _frmBugMan.ShowDialog()
+            _frmBugMan.Dispose()
         Catch
             Log(ex.Message, MsgBoxStyle.Critical, lmFilter, ex.ToString)
         End Try

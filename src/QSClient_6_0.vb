@@ -37,12 +37,18 @@ Public Class QSClient
         ' The connection stays open; every later Fill reuses this adapter and command.
         myConn.Open()
 
-        ' Must run before DBVersion is read below, because DBVersion reads the property rows it
-        ' loads.
-        LoadDBProps(adapt)
-        ' All rules are loaded once here, so getClause can reach outChar.RuleRow without a query.
-        adapt.SelectCommand.CommandText = String.Format(SELECT_ALL, Me.QSList.Rule.TableName)
-        adapt.Fill(Me.QSList.Rule)
+        Try
+            ' Must run before DBVersion is read below, because DBVersion reads the property rows it
+            ' loads.
+            LoadDBProps(adapt)
+            ' All rules are loaded once here, so getClause can reach outChar.RuleRow without a query.
+            adapt.SelectCommand.CommandText = String.Format(SELECT_ALL, Me.QSList.Rule.TableName)
+            adapt.Fill(Me.QSList.Rule)
+        Catch ex As Exception
+            ' No instance reaches the caller to dispose, so the connection is closed here.
+            myConn.Close()
+            Throw
+        End Try
 
         ' Only 6.0 and 6.5 set QSVersion; any other stored value leaves it Nothing.
         Select Case DBVersion

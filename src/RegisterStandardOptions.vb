@@ -34,9 +34,9 @@ Public Class RegisterStandardOptions
         If (xml Is Nothing) Then xml = DefaultXmlPath
         Dim writer As XmlSerializer = New XmlSerializer(GetType(RegisterStandardOptions))
 
-        Dim file As New StreamWriter(xml)
-        writer.Serialize(file, Me)
-        file.Close()
+        Using file As New StreamWriter(xml)
+            writer.Serialize(file, Me)
+        End Using
     End Sub
 
     Public Shared Function Read(Optional ByVal xml As String = Nothing) As RegisterStandardOptions
@@ -46,12 +46,12 @@ Public Class RegisterStandardOptions
 
         Try
             Dim reader As XmlSerializer = New XmlSerializer(GetType(RegisterStandardOptions))
-            Dim file As StreamReader = New StreamReader(xml)
+            Using file As StreamReader = New StreamReader(xml)
 
-            ' Any failure, including a missing or malformed file, yields a fresh default instance,
-            ' so the result is never Nothing.
-            opt = CType(reader.Deserialize(file), RegisterStandardOptions)
-            file.Close()
+                ' Any failure, including a missing or malformed file, yields a fresh default instance,
+                ' so the result is never Nothing.
+                opt = CType(reader.Deserialize(file), RegisterStandardOptions)
+            End Using
         Catch ex As Exception
             ' error happened, probably XML file was deleted
             opt = New RegisterStandardOptions
