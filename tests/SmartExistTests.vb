@@ -33,8 +33,9 @@ Public Class SmartExistTests
         Directory.Delete(env.DbFolder, True)
         Dim imp As New Import(log, False)
         Assert.ThrowsAny(Of IOException)(Function() imp.Import_Smart(New Collection From {inside}, True, "Smart"))
-        Assert.Contains("! " & inside.Name & vbTab, File.ReadAllText(log))
-        Assert.DoesNotContain("#<strOK>", File.ReadAllText(log))
+        Dim text As String = File.ReadAllText(log)
+        Assert.Contains("! " & inside.Name & vbTab, text)
+        Assert.DoesNotContain("#<strOK>", text)
     End Sub
 
     <Fact>
