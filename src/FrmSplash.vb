@@ -67,7 +67,7 @@ Public Class FrmSplash
         Dim wnd As IntPtr = Core.FindWindow(wndCaption)
         ' If the window already exists, only the message is sent and no process is started.
         If Not System.IntPtr.Zero.Equals(wnd) Then
-            Core.SendMessage(wnd, CType(&H800, Short), 0, 0, synchronized)
+            Core.SendMessage(wnd, &H800S, 0, 0, synchronized)
         Else
 
             If bShowSplash Then
@@ -104,14 +104,14 @@ Public Class FrmSplash
         ' The loop goes over a copy of the keys because entries are removed inside it.
         For Each sKey As String In New List(Of String)(procPool.Keys)
             wnd = Core.FindWindow(sKey)
-            proc = CType(procPool(sKey), Process)
+            proc = procPool(sKey)
             If Not System.IntPtr.Zero.Equals(wnd) OrElse _
                count >= timeOut OrElse _
                (proc IsNot Nothing AndAlso proc.HasExited) Then
                 procPool.Remove(sKey)
             End If
 
-            If Not System.IntPtr.Zero.Equals(wnd) Then Core.SendMessage(wnd, CType(&H800, Short), 0, 0, False)
+            If Not System.IntPtr.Zero.Equals(wnd) Then Core.SendMessage(wnd, &H800S, 0, 0, False)
         Next sKey
 
         If procPool.Count = 0 Then

@@ -19,7 +19,7 @@ Friend Class FileLoader
         Dim Coll As New Collection
         ' Splits on single spaces only; runs of spaces give empty entries, which are skipped
         ' below. Example: "pdf  tif" gives {"pdf", "tif"}.
-        Dim filters() As String = filter.Split(CType(" ", Char))
+        Dim filters() As String = filter.Split(" "c)
         Dim i As Integer
         For i = 0 To filters.GetUpperBound(0)
             ' A "*" anywhere overrides the other entries, so "pdf *" also returns Nothing.

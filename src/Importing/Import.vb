@@ -190,13 +190,13 @@ Namespace Importing
                             OnSubItemTextChange(lng_strReadingFiles)
 
                             Dim linkCat As Category
-                            Dim cref As DBDocument = DirectCast(cat(-2), DBDocument)
+                            Dim cref As DBDocument = cat(-2)
                             Dim CATfiles As New STDDocArray
                             Dim part As DBDocument
                             Dim index As Integer
                             Dim MissingLinks As New Specialized.StringCollection
 
-                            cref.File_ReadAllLinks(CType(CATfiles, I_DocArray), MissingLinks, _AbortReg, False, False)
+                            cref.File_ReadAllLinks(CATfiles, MissingLinks, _AbortReg, False, False)
 
                             'use count for CATfiles
                             OnSubCountChange(CATfiles.Count)
@@ -328,24 +328,24 @@ Namespace Importing
         ''' </summary>
         Private Sub AddCatHAndlers(ByVal c As Category)
             If Not c Is Nothing Then
-                AddHandler DirectCast(c, DBDocArray).DBMaxSynchroCount, AddressOf OnSubCountChange
-                AddHandler DirectCast(c, DBDocArray).DBSynchroDone, AddressOf catShowPrg
+                AddHandler c.DBMaxSynchroCount, AddressOf OnSubCountChange
+                AddHandler c.DBSynchroDone, AddressOf catShowPrg
                 AddHandler c.SIReadComplete, AddressOf ForAbort
                 AddHandler c.DocBeginLoad, AddressOf catDocBeginLoad
                 AddHandler c.PropsBeginLoad, AddressOf catPropsBeginLoad
                 AddHandler c.CancelNextAbortReg, AddressOf CancelNextAbortReg
-                AddHandler DirectCast(c, DBDocArray).DBError, AddressOf OnErrorOccurred
+                AddHandler c.DBError, AddressOf OnErrorOccurred
             End If
         End Sub
         Private Sub RemoveCatHandlers(ByVal c As Category)
             If Not c Is Nothing Then
-                RemoveHandler DirectCast(c, DBDocArray).DBMaxSynchroCount, AddressOf OnSubCountChange
-                RemoveHandler DirectCast(c, DBDocArray).DBSynchroDone, AddressOf catShowPrg
+                RemoveHandler c.DBMaxSynchroCount, AddressOf OnSubCountChange
+                RemoveHandler c.DBSynchroDone, AddressOf catShowPrg
                 RemoveHandler c.SIReadComplete, AddressOf ForAbort
                 RemoveHandler c.DocBeginLoad, AddressOf catDocBeginLoad
                 RemoveHandler c.PropsBeginLoad, AddressOf catPropsBeginLoad
                 RemoveHandler c.CancelNextAbortReg, AddressOf CancelNextAbortReg
-                RemoveHandler DirectCast(c, DBDocArray).DBError, AddressOf OnErrorOccurred
+                RemoveHandler c.DBError, AddressOf OnErrorOccurred
             End If
         End Sub
         ''' <summary>
@@ -362,7 +362,7 @@ Namespace Importing
                     Try
                         ' An unresolved reference is only logged; the document is still
                         ' synchronized.
-                        DB.DBDoc.GetDoc(sPAth, CType(d, I_SMAPDocument), Core.DocAll)
+                        DB.DBDoc.GetDoc(sPAth, d, Core.DocAll)
                     Catch ex As FileDocument.NCFCannotResolveException
                         _Logger.Log(ex.Message)
                     End Try
@@ -392,20 +392,20 @@ Namespace Importing
                         Dim mainCat As Category = RegisterCat
                         If Not mainCat(-2) Is Nothing Then
                             Dim cndb As New DBDocument
-                            Dim cnfname As String = FileServer.GetFileNameWithoutExtension(DirectCast(mainCat(-2), StdDocument).FilePath)
+                            Dim cnfname As String = FileServer.GetFileNameWithoutExtension(mainCat(-2).FilePath)
                             Dim ex As String = DB.DBDoc.GetDocByFilename(cnfname)
-                            DB.DBDoc.GetDoc(DirectCast(mainCat(-2), StdDocument).FilePath, CType(cndb, I_SMAPDocument), Core.DocAll)
+                            DB.DBDoc.GetDoc(mainCat(-2).FilePath, cndb, Core.DocAll)
                             ' An ID of -1 after GetDoc is treated as no record for this path. The
                             ' name check then still applies.
                             If Not cndb Is Nothing AndAlso cndb.ID <> -1 Then
-                                If DirectCast(mainCat(-2), StdDocument).StatusID = STATUS.SYNCHRONIZED Or cndb.StatusID = STATUS.SYNCHRONIZED Then
-                                    If Not FileServer.CompareFileNames(DirectCast(mainCat(-2), StdDocument).FilePath, cndb.FilePath) Then
+                                If mainCat(-2).StatusID = STATUS.SYNCHRONIZED Or cndb.StatusID = STATUS.SYNCHRONIZED Then
+                                    If Not FileServer.CompareFileNames(mainCat(-2).FilePath, cndb.FilePath) Then
                                         If Not ex = "#" Then
                                             Throw New FilenameExistsInDB
                                         End If
                                     End If
                                 Else
-                                    If Not FileServer.CompareFileNames(DirectCast(mainCat(-2), StdDocument).SourceFP, cndb.SourceFP) Then
+                                    If Not FileServer.CompareFileNames(mainCat(-2).SourceFP, cndb.SourceFP) Then
                                         If Not ex = "#" Then
                                             Throw New FilenameExistsInDB
                                         End If
