@@ -266,7 +266,7 @@ Public Class QSClient
             Return String.Format(stmt, _
                        QSList.CatElement.TableName, _
                        QSList.CatElement.InCatGUIDColumn.ColumnName, _
-                       QSList.CatElement.InCatVerColumn.ColumnName, docInfo.CategoryGUIDVer.Version.ToInteger, -1, _
+                       QSList.CatElement.InCatVerColumn.ColumnName, docInfo.CategoryGUIDVer.Version.ToInteger, QSCore.VERSION_ALL, _
                        QSList.CatElement.CoordinateColumn.ColumnName)
         End Function
     End Class

@@ -109,9 +109,9 @@ Public MustInherit Class QSCore
             adapt.SelectCommand.CommandText = String.Format(SELECT_NUM, Me.QSList.CatElement.TableName, Me.QSList.CatElement.InCatVerColumn.ColumnName, QSCore.VERSION_ALL)
             Try
                 adapt.SelectCommand.ExecuteScalar()
-                Me.QSList._Property.Add_PropertyRow(QSCore.DB_VERSION_KEY, 1)
+                Me.QSList._Property.Add_PropertyRow(QSCore.DB_VERSION_KEY, DBVersionEnum.DBV_6_5)
             Catch ex1 As Exception
-                Me.QSList._Property.Add_PropertyRow(QSCore.DB_VERSION_KEY, 0)
+                Me.QSList._Property.Add_PropertyRow(QSCore.DB_VERSION_KEY, DBVersionEnum.DBV_6_0)
             End Try
 
         End Try
