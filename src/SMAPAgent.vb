@@ -190,10 +190,8 @@ Public Class SMAPAgent
             End If
         Next i
         ' A new GUID on every run means both refresh values always differ from the previous run's.
-        Dim guid1 = System.Guid.NewGuid()
-        RegServer.SaveMachineSetting("AddTool", "refresh", guid1.ToString)
-        Dim guid2 = System.Guid.NewGuid()
-        RegServer.SaveMachineSetting("AddTool", "RefreshSM", guid2.ToString)
+        RegServer.SaveMachineSetting("AddTool", "refresh", System.Guid.NewGuid().ToString)
+        RegServer.SaveMachineSetting("AddTool", "RefreshSM", System.Guid.NewGuid().ToString)
 
         RegisterSmartWork(bSmartWork)
 

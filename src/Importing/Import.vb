@@ -893,7 +893,6 @@ Namespace Importing
 
             If Scheck = "" Then
                 Dim UNCPath As String = FileServer.GetUNC(path)
-                Sret = ""
                 ' An empty return means success. The folder is stored in UNC form only then.
                 Sret = FileLoader.RecurseTree(UNCPath, True, WithSubfolder, fls, CADExtfilter)
 
@@ -914,11 +913,8 @@ Namespace Importing
         ''' Each path is stored in UNC form with the given standard flag.
         ''' </summary>
         Public Sub SavePaths2DB(ByVal paths As ICountable, ByVal [STD] As Boolean)
-            Dim UNCPath As String = ""
-            Dim Sret As String = ""
             For Each path As String In paths
-                UNCPath = FileServer.GetUNC(path)
-                DB.Administrative.Add_Path(UNCPath, [STD])
+                DB.Administrative.Add_Path(FileServer.GetUNC(path), [STD])
             Next
         End Sub
 #End Region
@@ -928,8 +924,7 @@ Namespace Importing
         ''' </summary>
         Public Shared Function EDSRegisterDocAppDB(ByVal localPath As String) As Boolean
             Dim imp As New Import(True)
-            Dim lge As String = ""
-            imp.Import_STD(localPath, True, False, lge, False)
+            imp.Import_STD(localPath, True, False, "", False)
             Return True
         End Function
     End Class
