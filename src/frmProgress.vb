@@ -244,10 +244,10 @@ Public Class frmProgress
         AddHandler m.SubItemTextChange, AddressOf subSetText
     End Sub
 
-    Public Event StartPartEditor(ByRef c As Category, ByVal sPAth As String, ByVal msgText As String)
+    Public Event StartPartEditor(ByRef c As Category, ByVal sPath As String, ByVal msgText As String)
 
-    Private Sub StartPE(ByRef c As Category, ByVal sPAth As String, ByVal msgText As String)
-        RaiseEvent StartPartEditor(c, sPAth, msgText)
+    Private Sub StartPE(ByRef c As Category, ByVal sPath As String, ByVal msgText As String)
+        RaiseEvent StartPartEditor(c, sPath, msgText)
     End Sub
 #End Region
 
@@ -325,12 +325,12 @@ Public Class frmProgress
     End Function
     Public Function Register_STD(ByVal paths As ICountable, ByVal WithSubfolder As Boolean, ByVal checkVer As Boolean, ByVal scanlinks As Boolean, ByVal CADExtFilter As String, ByVal log As Boolean, ByVal multiPart As Boolean) As DialogResult
         m_Importer = New Import(IIf(bLog And log, sLogPath, ""), False)
-        Dim fls As Dictionary(Of String, String)
+        Dim files As Dictionary(Of String, String)
         Dim regOpts As New RegisterStandardOptions
-        fls = m_Importer.LoadFiles(paths, WithSubfolder, CADExtFilter, ImportMode.STD)
+        files = m_Importer.LoadFiles(paths, WithSubfolder, CADExtFilter, ImportMode.STD)
         ' With zero files found this gives an empty array.
-        ReDim regOpts.Files(fls.Count - 1)
-        fls.Keys.CopyTo(regOpts.Files, 0)
+        ReDim regOpts.Files(files.Count - 1)
+        files.Keys.CopyTo(regOpts.Files, 0)
 
         regOpts.CheckVer = checkVer
         regOpts.Scanlinks = scanlinks

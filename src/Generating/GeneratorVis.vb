@@ -111,34 +111,34 @@ Class GeneratorVis
 
     Public Sub Generate(ByVal Docs As DBDocArray, Optional ByVal cm As Base.Cad.CADClient = Nothing)
         Thread.Sleep(150)
-        Dim DocIter As StdDocument = Nothing
+        Dim doc As StdDocument = Nothing
         Dim iDoc As Integer = 1
 
         RaiseEvent MainCountChange(Docs.Count)
 
         ' Messages go to this memory log with critical message boxes on, not to the shared log
         ' used by GenerateCats.
-        Dim m_tmpLM As New MemoryLogMan()
-        m_tmpLM.bCriticalMessageBox = True
+        Dim tmpLM As New MemoryLogMan()
+        tmpLM.bCriticalMessageBox = True
 
         For Each de As DictionaryEntry In Docs
-            DocIter = CType(de.Value, StdDocument)
+            doc = CType(de.Value, StdDocument)
 
-            RaiseEvent MainItemChange(DocIter.PartName, iDoc)
+            RaiseEvent MainItemChange(doc.PartName, iDoc)
 
-            If DocIter.StatusID = STATUS.Normal Then
+            If doc.StatusID = STATUS.Normal Then
 
                 If iDoc < Docs.Count Then
                     ManagedFileMan.MultiGenMode = True
                 End If
 
                 Try
-                    DocIter.Generate(m_tmpLM, False, cm)
+                    doc.Generate(tmpLM, False, cm)
                 Catch wuEx As WebUploadException
-                    RaiseEvent ErrorOccurred(DocIter.DisplayPath, wuEx.Message)
+                    RaiseEvent ErrorOccurred(doc.DisplayPath, wuEx.Message)
                     If wuEx.abort Then Exit Sub
                 Catch ex As Exception
-                    RaiseEvent ErrorOccurred(DocIter.DisplayPath, ex.Message)
+                    RaiseEvent ErrorOccurred(doc.DisplayPath, ex.Message)
                 Finally
                     ManagedFileMan.MultiGenMode = False
                 End Try
@@ -149,7 +149,7 @@ Class GeneratorVis
 
             iDoc += 1
             ' This reports FilePath, while GenerateCats reports DisplayPath.
-            RaiseEvent DocGenerated(DocIter.FilePath)
+            RaiseEvent DocGenerated(doc.FilePath)
         Next
 
     End Sub

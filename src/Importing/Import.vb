@@ -22,8 +22,8 @@ Namespace Importing
         ''' <summary>
         ''' Listeners may replace the category through c. It is Nothing when raised.
         ''' </summary>
-        Public Event PartEditNeeded(ByRef c As Category, sPAth As String, msgText As String)
-        Public Event MissingLink(d As I_Document, missFIle As String, ByRef Abort As Boolean)
+        Public Event PartEditNeeded(ByRef c As Category, sPath As String, msgText As String)
+        Public Event MissingLink(d As I_Document, missFile As String, ByRef Abort As Boolean)
         ''' <summary>
         ''' Abort is bound to _AbortReg, so setting it True stops the running import.
         ''' </summary>
@@ -128,8 +128,8 @@ Namespace Importing
             RaiseEvent SubItemTextChange(descrip)
         End Sub
 
-        Protected Sub OnPartEditNeeded(ByRef c As Category, sPAth As String, msgText As String)
-            RaiseEvent PartEditNeeded(c, sPAth, msgText)
+        Protected Sub OnPartEditNeeded(ByRef c As Category, sPath As String, msgText As String)
+            RaiseEvent PartEditNeeded(c, sPath, msgText)
         End Sub
 
         Protected Sub OnMissingLink(D As I_Document, ByVal miss As String, ByRef Abort As Boolean)
@@ -140,19 +140,19 @@ Namespace Importing
         Protected Sub onUSERErrorOccured(filename As String, ByVal text As String, ByRef Abort As Boolean)
             RaiseEvent UserError(filename, text, Abort)
         End Sub
-        Public Sub Import_STD(ByVal path As String, bCheckVersion As Boolean, bWithLInks As Boolean, logtext As String, multipart As Boolean)
+        Public Sub Import_STD(ByVal path As String, bCheckVersion As Boolean, bWithLinks As Boolean, logtext As String, multipart As Boolean)
             Dim paths As New Base.CountableWrapStringDict(New Dictionary(Of String, String))
 
             paths.Dictionary.Add(path, path)
             SavePaths2DB(paths, True)
-            Import_STD(paths, bCheckVersion, bWithLInks, logtext, multipart, 1)
+            Import_STD(paths, bCheckVersion, bWithLinks, logtext, multipart, 1)
         End Sub
 
         ''' <summary>
         ''' startIndex is 1-based. With startIndex 3 the first two paths are still counted, reported
         ''' through MainItemChange and abort-checked, but not imported.
         ''' </summary>
-        Public Sub Import_STD(ByVal filePaths As ICountable, bCheckVersion As Boolean, bWithLInks As Boolean, logtext As String, MULTIpart As Boolean, Optional startIndex As Integer = 1)
+        Public Sub Import_STD(ByVal filePaths As ICountable, bCheckVersion As Boolean, bWithLinks As Boolean, logtext As String, multipart As Boolean, Optional startIndex As Integer = 1)
             'call methods for each file
             Dim cat As Category
             Dim i As Integer = 0
@@ -181,9 +181,9 @@ Namespace Importing
                 If i < startIndex Then Continue For
 
                 'load file
-                cat = RegisterCat(Path, bCheckVersion, True, MULTIpart)
+                cat = RegisterCat(Path, bCheckVersion, True, multipart)
                 If cat Is Nothing Then Continue For
-                If bWithLInks Then
+                If bWithLinks Then
                     'read links
                     If Not cat(-2) Is Nothing Then
                         If cat(-2).StatusID = STATUS.SYNCHRONIZED Then
@@ -326,7 +326,7 @@ Namespace Importing
         ''' Must stay in step with RemoveCatHandlers. RemoveHandler only detaches a delegate with
         ''' the same method and target.
         ''' </summary>
-        Private Sub AddCatHAndlers(ByVal c As Category)
+        Private Sub AddCatHandlers(ByVal c As Category)
             If Not c Is Nothing Then
                 AddHandler c.DBMaxSynchroCount, AddressOf OnSubCountChange
                 AddHandler c.DBSynchroDone, AddressOf catShowPrg
@@ -352,17 +352,17 @@ Namespace Importing
         ''' Reads a file into a new category and synchronizes it into the database. Returns Nothing
         ''' when the file or its data file is missing, on read and database errors and on abort.
         ''' </summary>
-        Private Function RegisterCat(ByVal sPAth As String, checkVer As Boolean, log As Boolean, MULTIpart As Boolean) As Category
+        Private Function RegisterCat(ByVal sPath As String, checkVer As Boolean, log As Boolean, multipart As Boolean) As Category
             ' And evaluates both checks. In update mode, a missing multipart file is left
             ' untouched. Otherwise the stored document is reloaded and resynchronized.
-            If Not (FileServer.FileExists(sPAth) And FileServer.DAT_fileExists(sPAth)) Then
-                If _Update AndAlso MULTIpart Then
+            If Not (FileServer.FileExists(sPath) And FileServer.DAT_fileExists(sPath)) Then
+                If _Update AndAlso multipart Then
                 Else
-                    Dim d As New StdDocument(sPAth)
+                    Dim d As New StdDocument(sPath)
                     Try
                         ' An unresolved reference is only logged; the document is still
                         ' synchronized.
-                        DB.DBDoc.GetDoc(sPAth, d, Core.DocAll)
+                        DB.DBDoc.GetDoc(sPath, d, Core.DocAll)
                     Catch ex As FileDocument.NCFCannotResolveException
                         _Logger.Log(ex.Message)
                     End Try
@@ -374,16 +374,16 @@ Namespace Importing
             RegisterCat = New Category()
             RegisterCat.CheckVersion = checkVer
 
-            AddCatHAndlers(RegisterCat)
+            AddCatHandlers(RegisterCat)
             OnSubCountChange(0)
             OnSubItemTextChange(lng_strReadFileStruct)
             Dim catOK As Boolean = True
 
             Try
                 If (Settings.TargetPlatform = Settings.eTargetPlatform.TEAMCENTER Or Settings.TargetPlatform = Settings.eTargetPlatform.PLM) Then
-                    FileServer.CheckExistingManaged(FileServer.GetManagedPath(sPAth, False))
+                    FileServer.CheckExistingManaged(FileServer.GetManagedPath(sPath, False))
                 End If
-                RegisterCat.ReadSmapInfo(sPAth, _AbortReg, False, False, True)
+                RegisterCat.ReadSmapInfo(sPath, _AbortReg, False, False, True)
                 ' Duplicate-name check on the managed platforms, skipped in update mode. It
                 ' compares file paths when either side is synchronized and source paths otherwise.
                 ' It throws only when the name lookup above did not return "#".
@@ -420,15 +420,15 @@ Namespace Importing
                     End If
                 End If
             Catch ex As FileDocument.NCFCannotResolveException
-                OnErrorOccurred(sPAth, ex.Message)
-                _Logger.Log(sPAth, ex.Message, True)
+                OnErrorOccurred(sPath, ex.Message)
+                _Logger.Log(sPath, ex.Message, True)
                 catOK = False
                 RegisterCat = Nothing
             Catch e As FilenameExistsInDB
                 Dim msg As String = Singleton(Of LRS).Instance("tcSameFilenameNotSupported", "#<tcSameFilenameNotSupported>")
                 msg = String.Format(msg, IIf(Settings.TargetPlatform = Settings.eTargetPlatform.TEAMCENTER, "Teamcenter", "Solid Edge SP"))
-                OnErrorOccurred(sPAth, msg)
-                _Logger.Log(sPAth, msg, True)
+                OnErrorOccurred(sPath, msg)
+                _Logger.Log(sPath, msg, True)
                 catOK = False
                 RegisterCat = Nothing
             Catch ex As MultiLangException
@@ -440,20 +440,20 @@ Namespace Importing
                 ' LastIndexOf on lower-cased strings is a case-insensitive "contains". On the
                 ' managed platforms, a path inside the standard folder gets no PartEditNeeded, no
                 ' ErrorOccurred and no log entry.
-                If Not ((Settings.TargetPlatform = Settings.eTargetPlatform.TEAMCENTER Or Settings.TargetPlatform = Settings.eTargetPlatform.PLM) And Not sPAth.ToLower.LastIndexOf(Settings.StandardFolder.ToLower) = -1) Then
-                    OnPartEditNeeded(RegisterCat, sPAth, ex.Message)
+                If Not ((Settings.TargetPlatform = Settings.eTargetPlatform.TEAMCENTER Or Settings.TargetPlatform = Settings.eTargetPlatform.PLM) And Not sPath.ToLower.LastIndexOf(Settings.StandardFolder.ToLower) = -1) Then
+                    OnPartEditNeeded(RegisterCat, sPath, ex.Message)
                     If RegisterCat Is Nothing Then
-                        OnErrorOccurred(sPAth, ex.Message)
-                        _Logger.Log(sPAth, ex.Message, True)
+                        OnErrorOccurred(sPath, ex.Message)
+                        _Logger.Log(sPath, ex.Message, True)
                     Else
                         If log Then
-                            _Logger.Log(sPAth, " [1] " & lng_strOK, False)
+                            _Logger.Log(sPath, " [1] " & lng_strOK, False)
                         End If
                     End If
                 End If
                 catOK = False
             Catch ex As Exception
-                _Logger.Log(sPAth, ex.Message, True)
+                _Logger.Log(sPath, ex.Message, True)
                 RegisterCat = Nothing
                 catOK = False
             End Try
@@ -467,17 +467,17 @@ Namespace Importing
                     Try
                         RegisterCat.Synchronize(_AbortReg)
                     Catch ex As Exception
-                        _Logger.Log(sPAth, ex.Message, True)
+                        _Logger.Log(sPath, ex.Message, True)
                         RegisterCat = Nothing
                         catOK = False
                     End Try
                     If log And catOK Then
                         If _AbortReg Then
-                            _Logger.Log(sPAth, Singleton(Of LRS).Instance("lp.qpm.Aborted", "#<lp.qpm.Aborted>"), False)
+                            _Logger.Log(sPath, Singleton(Of LRS).Instance("lp.qpm.Aborted", "#<lp.qpm.Aborted>"), False)
                         Else
                             ' Logs the entry count, e.g. 12 entries give " [12] " followed by the
                             ' OK text.
-                            _Logger.Log(sPAth, " [" & RegisterCat.Count & "] " & lng_strOK, False)
+                            _Logger.Log(sPath, " [" & RegisterCat.Count & "] " & lng_strOK, False)
                         End If
                     End If
                 End If
@@ -500,14 +500,14 @@ Namespace Importing
         ''' Same flow as RegisterCat, but without the platform and duplicate-name checks. The GUIDs
         ''' are passed to Synchronize, and PartEditNeeded is always offered on a MultiLangException.
         ''' </summary>
-        Private Function RegisterCatSmart(ByVal sPAth As String, ByVal Guids As Dictionary(Of String, String), ByVal checkVer As Boolean, ByVal log As Boolean) As Category
-            If Not (FileServer.FileExists(sPAth) And FileServer.DAT_fileExists(sPAth)) Then
+        Private Function RegisterCatSmart(ByVal sPath As String, ByVal Guids As Dictionary(Of String, String), ByVal checkVer As Boolean, ByVal log As Boolean) As Category
+            If Not (FileServer.FileExists(sPath) And FileServer.DAT_fileExists(sPath)) Then
                 If _Update Then
                 Else
                     Dim d As StdDocument
                     Try
                         d = New StdDocument(-1)
-                        d.FilePath = sPAth
+                        d.FilePath = sPath
                     Catch ex As FileDocument.NCFCannotResolveException
                         _Logger.Log(ex.Message)
                     End Try
@@ -520,34 +520,34 @@ Namespace Importing
             RegisterCatSmart = New Category()
             RegisterCatSmart.CheckVersion = checkVer
 
-            AddCatHAndlers(RegisterCatSmart)
+            AddCatHandlers(RegisterCatSmart)
             OnSubCountChange(0)
             OnSubItemTextChange(lng_strReadFileStruct)
             Dim catOK As Boolean = True
 
             Try
-                RegisterCatSmart.ReadSmapInfo(sPAth, _AbortReg, False, False, True)
+                RegisterCatSmart.ReadSmapInfo(sPath, _AbortReg, False, False, True)
             Catch ex As FileDocument.NCFCannotResolveException
-                OnErrorOccurred(sPAth, ex.Message)
-                _Logger.Log(sPAth, ex.Message, True)
+                OnErrorOccurred(sPath, ex.Message)
+                _Logger.Log(sPath, ex.Message, True)
                 catOK = False
                 RegisterCatSmart = Nothing
             Catch ex As MultiLangException
                 RemoveCatHandlers(RegisterCatSmart)
                 RegisterCatSmart.Clear()
                 RegisterCatSmart = Nothing
-                OnPartEditNeeded(RegisterCatSmart, sPAth, ex.Message)
+                OnPartEditNeeded(RegisterCatSmart, sPath, ex.Message)
                 If RegisterCatSmart Is Nothing Then
-                    OnErrorOccurred(sPAth, ex.Message)
-                    _Logger.Log(sPAth, ex.Message, True)
+                    OnErrorOccurred(sPath, ex.Message)
+                    _Logger.Log(sPath, ex.Message, True)
                 Else
                     If log Then
-                        _Logger.Log(sPAth, " [1] " & lng_strOK, False)
+                        _Logger.Log(sPath, " [1] " & lng_strOK, False)
                     End If
                 End If
                 catOK = False
             Catch ex As Exception
-                _Logger.Log(sPAth, ex.Message, True)
+                _Logger.Log(sPath, ex.Message, True)
                 RegisterCatSmart = Nothing
                 catOK = False
             End Try
@@ -559,15 +559,15 @@ Namespace Importing
                     Try
                         RegisterCatSmart.Synchronize(_AbortReg, Guids)
                     Catch ex As Exception
-                        _Logger.Log(sPAth, ex.Message, True)
+                        _Logger.Log(sPath, ex.Message, True)
                         RegisterCatSmart = Nothing
                         catOK = False
                     End Try
                     If log And catOK Then
                         If _AbortReg Then
-                            _Logger.Log(sPAth, Singleton(Of LRS).Instance("lp.qpm.Aborted", "#<lp.qpm.Aborted>"), False)
+                            _Logger.Log(sPath, Singleton(Of LRS).Instance("lp.qpm.Aborted", "#<lp.qpm.Aborted>"), False)
                         Else
-                            _Logger.Log(sPAth, " [" & RegisterCatSmart.Count & "] " & lng_strOK, False)
+                            _Logger.Log(sPath, " [" & RegisterCatSmart.Count & "] " & lng_strOK, False)
                         End If
                     End If
                 End If
@@ -618,11 +618,11 @@ Namespace Importing
         ''' Returns the document ID, or -1 when nothing was registered. In update mode a missing
         ''' file marks its existing record REPLACE_DOC and returns the lookup result.
         ''' </summary>
-        Private Function ImportNCF(ByVal sPAth As String) As Integer
+        Private Function ImportNCF(ByVal sPath As String) As Integer
             Dim docPath As String
-            If Not (FileServer.FileExists(sPAth) And FileServer.DAT_fileExists(sPAth)) Then
+            If Not (FileServer.FileExists(sPath) And FileServer.DAT_fileExists(sPath)) Then
                 If _Update Then
-                    Dim res As Integer = DB.DBDoc.Get_DocID_By_FilePath(sPAth)
+                    Dim res As Integer = DB.DBDoc.Get_DocID_By_FilePath(sPath)
                     If res > 0 Then
                         DB.DBDoc.UpdateStatus(res, STATUS.REPLACE_DOC)
                     End If
@@ -631,21 +631,21 @@ Namespace Importing
                     Return -1
                 End If
             Else
-                If UCase(FileServer.GetExtensionName(sPAth)) = "smp".ToUpper Then
-                    docPath = sPAth
+                If UCase(FileServer.GetExtensionName(sPath)) = "smp".ToUpper Then
+                    docPath = sPath
                 Else
                     Dim smpPath As String
-                    Dim ext As String = FileServer.GetExtensionName(sPAth)
+                    Dim ext As String = FileServer.GetExtensionName(sPath)
                     ' Keeps the dot: for "a.lnk" the extension "lnk" is cut to "a.", and the file
                     ' becomes "a.smp".
-                    smpPath = Left(sPAth, Len(sPAth) - Len(ext))
+                    smpPath = Left(sPath, Len(sPath) - Len(ext))
                     smpPath &= "smp"
-                    FileServer.Copy(sPAth, smpPath, True)
+                    FileServer.Copy(sPath, smpPath, True)
                     Dim attrib As FileServer.FILE_ATTRIBUTE
                     ' Attributes are read before the original is deleted, then applied to the .smp
                     ' copy.
-                    attrib = FileServer.GetFileAttribute(sPAth)
-                    FileServer.DeleteFile(sPAth, True)
+                    attrib = FileServer.GetFileAttribute(sPath)
+                    FileServer.DeleteFile(sPath, True)
                     FileServer.SetFileAttribute(smpPath, attrib)
                     docPath = smpPath
                 End If
@@ -680,7 +680,7 @@ Namespace Importing
             If Not (FileServer.FileExists(spath) And FileServer.DAT_fileExists(spath)) Then
                 If _Update Then
                     Try
-                        d = e_GetDocINst(spath)
+                        d = e_GetDocInst(spath)
                         d.FilePath = spath
                     Catch ex As FileDocument.NCFCannotResolveException
                         _Logger.Log(ex.Message)
@@ -809,7 +809,7 @@ Namespace Importing
             End If
 
         End Sub
-        Private Function e_GetDocINst(path As String) As DBDocument
+        Private Function e_GetDocInst(path As String) As DBDocument
             Return New DBDocument()
         End Function
         ''' <summary>
@@ -817,7 +817,7 @@ Namespace Importing
         ''' </summary>
         Private Function e_getSynchrUserDoc(ByVal path As String) As DBDocument
             Dim d As DBDocument
-            d = e_GetDocINst(path)
+            d = e_GetDocInst(path)
             d.FilePath = path
             If FileServer.CompareFileNames(d.FileName, Base.Cad.CadServer.CADMan.LNKTemplate) Then
                 Return Nothing
