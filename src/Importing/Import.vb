@@ -631,7 +631,7 @@ Namespace Importing
                     Return -1
                 End If
             Else
-                If UCase(FileServer.GetExtensionName(sPath)) = "smp".ToUpper Then
+                If UCase(FileServer.GetExtensionName(sPath)) = "SMP" Then
                     docPath = sPath
                 Else
                     Dim smpPath As String
